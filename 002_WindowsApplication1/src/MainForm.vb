@@ -133,7 +133,7 @@ Public Class MainForm
                         theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
                     Catch ex As Exception
                         theServer.Close()
-                        doerror("Server cannot communicate with router.")
+                        BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
                         Exit Sub
                     End Try
                     theServer.Close()
@@ -142,7 +142,7 @@ Public Class MainForm
                     buf = System.Text.Encoding.ASCII.GetBytes("ERROR: Server cannot communicate with router.")
                     theServer.Send(buf)
                     theServer.Close()
-                    doerror("Server cannot communicate with router.")
+                    BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
                 End If
 
             End If
@@ -204,6 +204,7 @@ Public Class MainForm
             myRouter.Timeout = 30
             If myRouter.isConnected = False Then
                 BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Cannot connect to the router!"})
+                My.Computer.FileSystem.DeleteFile("tunnel" & Trim(Str(tunnel)) & ".dat")
                 Exit Function
             End If
             myRouter.Send("Username:", txtUser.Text)
@@ -218,6 +219,7 @@ Public Class MainForm
             myRouter.Send(">", "quit")
             If myRouter.HasTimedOut Then
                 BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Cannot communicate properly with the router. Check username and password."})
+                My.Computer.FileSystem.DeleteFile("tunnel" & Trim(Str(tunnel)) & ".dat")
                 Exit Function
             End If
 
