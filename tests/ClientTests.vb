@@ -18,6 +18,7 @@ Public Class ClientTests
     Public Sub NoServerGivesCannotConnectAndShowsTheWindow()
         Using client As Dynamic_IP_Client.MainForm = StartClient("127.0.0.1", "07")
             Assert.StartsWith("Cannot connect with specified address.", client.trayIcon.BalloonTipText)
+            Application.DoEvents()
             Assert.True(client.Visible)
             Assert.Equal("Unknown", client.labelAddress.Text)
         End Using

@@ -29,7 +29,7 @@ Public Class MainForm
 
         If TextBox1.Text <> "" And MaskedTextBox2.Text.Trim(CType("_", Char)) <> "" Then
             labelAddress.Text = "Unknown"
-            Me.Hide()
+            BeginInvoke(New MethodInvoker(AddressOf Hide))
         End If
 
         process()
@@ -78,10 +78,10 @@ Public Class MainForm
                 sock.ReceiveTimeout = 30000
                 sock.Connect(end1)
                 sock.Send(data, 1, Net.Sockets.SocketFlags.None)
-                sock.Receive(data, 512, Net.Sockets.SocketFlags.None)
+                Dim count As Integer = sock.Receive(data, 512, Net.Sockets.SocketFlags.None)
                 sock.Close()
 
-                Dim result As String = System.Text.Encoding.ASCII.GetString(data)
+                Dim result As String = System.Text.Encoding.ASCII.GetString(data, 0, count)
                 If result.Contains("ERROR") Then
                     trayIcon.BalloonTipIcon = ToolTipIcon.Error
                     trayIcon.BalloonTipTitle = "TunnelWatch Client Error"
@@ -94,6 +94,7 @@ Public Class MainForm
                 End If
 
             Catch ex As Exception
+                sock.Close()
                 trayIcon.BalloonTipIcon = ToolTipIcon.Error
                 trayIcon.BalloonTipTitle = "TunnelWatch Client Error"
                 trayIcon.BalloonTipText = "Cannot connect with specified address." & vbNewLine & "1.) Ensure address is correct" & vbNewLine & "2.) Ensure that the main office is running the server"
@@ -101,7 +102,7 @@ Public Class MainForm
 
                 ' The form is shown on failure so the address can be corrected.
                 WindowState = FormWindowState.Normal
-                Me.Show()
+                BeginInvoke(New MethodInvoker(AddressOf Show))
             End Try
         End If
 

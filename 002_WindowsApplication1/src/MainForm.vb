@@ -90,7 +90,7 @@ Public Class MainForm
                 End With
 
             Else
-                Me.Hide()
+                BeginInvoke(New MethodInvoker(AddressOf Hide))
             End If
         Else
             LogIt("Cannot start, trial period expired.") ' Licenses expired.
@@ -113,39 +113,47 @@ Public Class MainForm
 
         While (True)
             theServer = serverSocket.Accept()
-            theServer.Receive(buf)
-            Dim clientEP As IPEndPoint = theServer.RemoteEndPoint
-            Dim clientAddress As String = clientEP.Address.ToString()
-            Dim oldIP As String
-
             Try
-                oldIP = My.Computer.FileSystem.ReadAllText(Str(buf(0)) & ".ip")
-            Catch ex As Exception
-                oldIP = ""
-            End Try
+                If theServer.Receive(buf) = 0 Then
+                    ' The client closed before it sent its ID.
+                    theServer.Close()
+                    Continue While
+                End If
+                Dim clientEP As IPEndPoint = theServer.RemoteEndPoint
+                Dim clientAddress As String = clientEP.Address.ToString()
+                Dim oldIP As String
 
-            If oldIP = clientAddress Then
-                theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
-                theServer.Close()
-            Else
-                If (process(buf(0), clientAddress)) Then
-                    Try
-                        theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
-                    Catch ex As Exception
+                Try
+                    oldIP = My.Computer.FileSystem.ReadAllText(Str(buf(0)) & ".ip")
+                Catch ex As Exception
+                    oldIP = ""
+                End Try
+
+                If oldIP = clientAddress Then
+                    theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
+                    theServer.Close()
+                Else
+                    If (process(buf(0), clientAddress)) Then
+                        Try
+                            theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
+                        Catch ex As Exception
+                            theServer.Close()
+                            BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
+                            Continue While
+                        End Try
+                        theServer.Close()
+                        My.Computer.FileSystem.WriteAllText(Str(buf(0)) & ".ip", clientAddress, False)
+                    Else
+                        buf = System.Text.Encoding.ASCII.GetBytes("ERROR: Server cannot communicate with router.")
+                        theServer.Send(buf)
                         theServer.Close()
                         BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
-                        Exit Sub
-                    End Try
-                    theServer.Close()
-                    My.Computer.FileSystem.WriteAllText(Str(buf(0)) & ".ip", clientAddress, True)
-                Else
-                    buf = System.Text.Encoding.ASCII.GetBytes("ERROR: Server cannot communicate with router.")
-                    theServer.Send(buf)
-                    theServer.Close()
-                    BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
-                End If
+                    End If
 
-            End If
+                End If
+            Catch ex As SocketException
+                theServer.Close()
+            End Try
         End While
 
     End Sub
