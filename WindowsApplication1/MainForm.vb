@@ -6,7 +6,7 @@ Public Class MainForm
     Public theMac As String
 
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         My.Settings.routerUsername = txtUser.Text
         My.Settings.routerPassword = txtPass.Text
         My.Settings.routerAddress = txtAddress.Text
@@ -20,7 +20,7 @@ Public Class MainForm
 
     Public maxTunnels As Integer
     Public register As Boolean
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim startDate As Date = Date.Now
         Dim newString As String = String.Empty
         Dim goodDate As TimeSpan = TimeSpan.Zero
