@@ -103,7 +103,7 @@ Public Class MainForm
 
     Private Sub TheWorker()
         ' Listen for connections.
-        Dim theServer As System.Net.Sockets.Socket
+        Dim theClient As System.Net.Sockets.Socket
         Dim buf(1024) As Byte
         Dim serverEP As New System.Net.IPEndPoint(System.Net.IPAddress.Parse("0.0.0.0"), 10405)
         Dim serverSocket As New System.Net.Sockets.Socket(serverEP.AddressFamily, Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
@@ -112,14 +112,14 @@ Public Class MainForm
         serverSocket.Listen(10)
 
         While (True)
-            theServer = serverSocket.Accept()
+            theClient = serverSocket.Accept()
             Try
-                If theServer.Receive(buf) = 0 Then
+                If theClient.Receive(buf) = 0 Then
                     ' The client closed before it sent its ID.
-                    theServer.Close()
+                    theClient.Close()
                     Continue While
                 End If
-                Dim clientEP As IPEndPoint = theServer.RemoteEndPoint
+                Dim clientEP As IPEndPoint = theClient.RemoteEndPoint
                 Dim clientAddress As String = clientEP.Address.ToString()
                 Dim oldIP As String
 
@@ -130,29 +130,29 @@ Public Class MainForm
                 End Try
 
                 If oldIP = clientAddress Then
-                    theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
-                    theServer.Close()
+                    theClient.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
+                    theClient.Close()
                 Else
                     If (process(buf(0), clientAddress)) Then
                         Try
-                            theServer.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
+                            theClient.Send(System.Text.Encoding.ASCII.GetBytes(clientAddress))
                         Catch ex As Exception
-                            theServer.Close()
+                            theClient.Close()
                             BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
                             Continue While
                         End Try
-                        theServer.Close()
+                        theClient.Close()
                         My.Computer.FileSystem.WriteAllText(Str(buf(0)) & ".ip", clientAddress, False)
                     Else
                         buf = System.Text.Encoding.ASCII.GetBytes("ERROR: Server cannot communicate with router.")
-                        theServer.Send(buf)
-                        theServer.Close()
+                        theClient.Send(buf)
+                        theClient.Close()
                         BeginInvoke(New doerrorDelegate(AddressOf doerror), New Object() {"Server cannot communicate with router."})
                     End If
 
                 End If
             Catch ex As SocketException
-                theServer.Close()
+                theClient.Close()
             End Try
         End While
 
