@@ -105,7 +105,7 @@ Public Class MainForm
         ' Listen for connections.
         Dim theClient As System.Net.Sockets.Socket
         Dim buf(1024) As Byte
-        Dim serverEP As New System.Net.IPEndPoint(System.Net.IPAddress.Parse("0.0.0.0"), 10405)
+        Dim serverEP As New System.Net.IPEndPoint(System.Net.IPAddress.Any, 10405)
         Dim serverSocket As New System.Net.Sockets.Socket(serverEP.AddressFamily, Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
 
         serverSocket.Bind(serverEP)
