@@ -27,7 +27,7 @@ Public Class MainForm
         TextBox1.Text = My.Settings.address
         MaskedTextBox2.Text = My.Settings.id
 
-        If TextBox1.Text <> "" And MaskedTextBox2.Text.Trim(CType("_", Char)) <> "" Then
+        If TextBox1.Text <> "" And MaskedTextBox2.Text.Trim("_"c) <> "" Then
             labelAddress.Text = "Unknown"
             BeginInvoke(New MethodInvoker(AddressOf Hide))
         End If
@@ -44,13 +44,13 @@ Public Class MainForm
         My.Settings.id = MaskedTextBox2.Text
         My.Settings.Save()
 
-        Dim seperate() As String = TextBox1.Text.Split(CType(".", Char))
+        Dim seperate() As String = TextBox1.Text.Split("."c)
         ' The call is synchronous on the UI thread. Every path through the If reaches the
         ' re-enable lines at the end.
         Button1.Text = "Updating..."
         Button1.Enabled = False
 
-        If TextBox1.Text = "" Or MaskedTextBox2.Text.Trim(CType("_", Char)) = "" Then
+        If TextBox1.Text = "" Or MaskedTextBox2.Text.Trim("_"c) = "" Then
             trayIcon.BalloonTipIcon = ToolTipIcon.Error
             trayIcon.BalloonTipTitle = "TunnelWatch Client Error"
             trayIcon.BalloonTipText = "You need to enter the address and ID to use this tool."
@@ -70,7 +70,7 @@ Public Class MainForm
 
             ' The ID travels as one byte. Val of the trimmed text gives 0 to 99 for the two-digit
             ' mask, e.g. "07" becomes 7, so it fits a Byte.
-            data(0) = CType(Val(MaskedTextBox2.Text.Trim(CType("_", Char))), Byte)
+            data(0) = CType(Val(MaskedTextBox2.Text.Trim("_"c)), Byte)
 
             Try
                 ' Applies to Receive only. A reply slower than 30 seconds throws and is handled by
