@@ -64,9 +64,9 @@ Public Class MainForm
             ' VB bounds are inclusive, so this is 513 bytes. Only byte 0 is sent, and the same
             ' buffer then receives up to 512 reply bytes.
             Dim data(512) As Byte
-            Dim end1 As New Net.IPEndPoint(Net.IPAddress.Parse(TextBox1.Text), 10405)
+            Dim serverEP As New Net.IPEndPoint(Net.IPAddress.Parse(TextBox1.Text), 10405)
 
-            Dim sock As New Net.Sockets.Socket(end1.AddressFamily, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
+            Dim sock As New Net.Sockets.Socket(serverEP.AddressFamily, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
 
             ' The ID travels as one byte. Val of the trimmed text gives 0 to 99 for the two-digit
             ' mask, e.g. "07" becomes 7, so it fits a Byte.
@@ -76,7 +76,7 @@ Public Class MainForm
                 ' Applies to Receive only. A reply slower than 30 seconds throws and is handled by
                 ' the Catch below.
                 sock.ReceiveTimeout = 30000
-                sock.Connect(end1)
+                sock.Connect(serverEP)
                 sock.Send(data, 1, Net.Sockets.SocketFlags.None)
                 Dim count As Integer = sock.Receive(data, 512, Net.Sockets.SocketFlags.None)
                 sock.Close()
